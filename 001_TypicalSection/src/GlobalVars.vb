@@ -183,15 +183,15 @@ Public Class UserSettings
         Dim path As String = Windows.Forms.Application.UserAppDataPath
         ' UserAppDataPath ends in the product version folder. Dropping that folder lets every
         ' version share one config file.
-        path = path.Substring(0, path.LastIndexOf("\"))
+        path = path.Substring(0, path.LastIndexOf(IO.Path.DirectorySeparatorChar))
         Dim module_name As String = Reflection.Assembly.GetEntryAssembly().Location
-        path &= "\" & IO.Path.GetFileName(module_name)
+        path &= IO.Path.DirectorySeparatorChar & IO.Path.GetFileName(module_name)
         If configFileOverride = "" Then
             ' Example: ...\Product\Tool.exe becomes ...\Product\Tool.config.xml.
             path = path.Substring(0, path.LastIndexOf(".")) & ".config.xml"
         Else
             ' Strips the exe name again and places the override file name in the same folder.
-            path = path.Substring(0, path.LastIndexOf("\")) & "\" & configFileOverride
+            path = path.Substring(0, path.LastIndexOf(IO.Path.DirectorySeparatorChar)) & IO.Path.DirectorySeparatorChar & configFileOverride
         End If
         Return path
     End Function
