@@ -22,6 +22,8 @@ Public Class frmMain
     Private Sub frmMain_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Dim ctl, objItem As Control
         If Not ustnInterface.isAppRunning("OpenRoadsDesigner") Then
+            ' Mono's Windows Forms sets the menu on the window after Load, when a closed one has no handle.
+            Me.Menu = Nothing
             Me.Close()
             Return
         Else

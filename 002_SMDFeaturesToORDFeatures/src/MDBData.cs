@@ -192,10 +192,8 @@ namespace SMDFeatures_To_ORDFeatures
                                         {
                                             string sDData = ((string)objDData).ToUpper().Replace(@" ", @"_");
                                             // A point row counts only when its matching cell name
-                                            // or symbol character is filled in. If POINT_CELL_NAME
-                                            // is absent, the throw is caught and the row is
-                                            // skipped.
-                                            if (((sDData.StartsWith(@"POINT_CELL") && row["POINT_CELL_NAME"].ToString() != "")) || ((sDData.StartsWith(@"POINT_SYMBOL") && row["POINT_SYMBOL_CHARACTER"].ToString() != "")))
+                                            // or symbol character is filled in.
+                                            if (((sDData.StartsWith(@"POINT_CELL") && sCellName != "")) || ((sDData.StartsWith(@"POINT_SYMBOL") && sPointSymbolCharacter != "")))
                                             {
                                                 //found it
                                                 sPointTemplateName = sParentPath + @"\" + sDData + @"\" + sMyName;
