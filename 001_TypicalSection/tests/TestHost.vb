@@ -24,14 +24,24 @@ Public Class TestHost
             While Process.GetProcessesByName("OpenRoadsDesigner").Length = 0
                 Threading.Thread.Sleep(10)
             End While
+        Else
+            For Each running As Process In Process.GetProcessesByName("OpenRoadsDesigner")
+                running.Kill()
+                running.WaitForExit()
+            Next
         End If
         Console.SetOut(output)
         Console.SetIn(New StringReader(""))
         AddHandler closer.Tick, AddressOf CloseMessageBoxes
         closer.Start()
-        Form = New frmMain()
-        Form.Show()
-        System.Windows.Forms.Application.DoEvents()
+        Try
+            Form = New frmMain()
+            Form.Show()
+            System.Windows.Forms.Application.DoEvents()
+        Catch
+            Dispose()
+            Throw
+        End Try
     End Sub
 
     ''' <summary>What the CAD stand-in printed since the last call.</summary>
@@ -66,7 +76,7 @@ Public Class TestHost
 
     Public Sub Dispose() Implements IDisposable.Dispose
         closer.Stop()
-        If Not Form.IsDisposed Then Form.Dispose()
+        If Form IsNot Nothing AndAlso Not Form.IsDisposed Then Form.Dispose()
         If cad IsNot Nothing Then
             cad.Kill()
             cad.WaitForExit()
