@@ -14,7 +14,8 @@ Public Class TestHost
     Public ReadOnly Form As frmMain
     Public ReadOnly Messages As New List(Of String)
     Private ReadOnly cad As Process
-    Private ReadOnly output As New StringWriter()
+    Private ReadOnly original As TextWriter = Console.Out
+    Private ReadOnly output As New ThreadWriter(original)
     Private ReadOnly closer As New Timer With {.Interval = 50}
 
     Public Sub New(Optional ByVal withCad As Boolean = True)
@@ -81,6 +82,33 @@ Public Class TestHost
             cad.Kill()
             cad.WaitForExit()
         End If
-        Console.SetOut(New StreamWriter(Console.OpenStandardOutput()) With {.AutoFlush = True})
+        Console.SetOut(original)
     End Sub
+
+    ''' <summary>
+    ''' Keeps what the test's own thread writes, where the form and the CAD stand-in run, and
+    ''' passes on what the test runner writes from its other threads.
+    ''' </summary>
+    Private Class ThreadWriter
+        Inherits StringWriter
+
+        Private ReadOnly testThread As Threading.Thread = Threading.Thread.CurrentThread
+        Private ReadOnly others As TextWriter
+
+        Public Sub New(ByVal others As TextWriter)
+            Me.others = others
+        End Sub
+
+        Public Overrides Sub Write(ByVal value As Char)
+            If Threading.Thread.CurrentThread Is testThread Then MyBase.Write(value) Else others.Write(value)
+        End Sub
+
+        Public Overrides Sub Write(ByVal value As String)
+            If Threading.Thread.CurrentThread Is testThread Then MyBase.Write(value) Else others.Write(value)
+        End Sub
+
+        Public Overrides Sub Write(ByVal buffer As Char(), ByVal index As Integer, ByVal count As Integer)
+            If Threading.Thread.CurrentThread Is testThread Then MyBase.Write(buffer, index, count) Else others.Write(buffer, index, count)
+        End Sub
+    End Class
 End Class
