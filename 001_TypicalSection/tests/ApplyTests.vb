@@ -4,6 +4,16 @@ Public Class ApplyTests
         Return line.Substring(line.IndexOf(" (") + 1)
     End Function
 
+    ''' <summary>The quoted text of each element of a kind that was added.</summary>
+    Private Shared Function Texts(ByVal host As TestHost, ByVal lines As String(), ByVal kind As String) As IEnumerable(Of String)
+        Return host.Added(lines, kind).Select(Function(l) l.Split(""""c)(1))
+    End Function
+
+    ''' <summary>The texts of the layer callouts.</summary>
+    Private Shared Function Callouts(ByVal host As TestHost, ByVal lines As String()) As IEnumerable(Of String)
+        Return Texts(host, lines, "Text").Where(Function(t) t.Contains(" Inches "))
+    End Function
+
     <Fact>
     Public Sub Apply_Defaults_DrawsTheExampleSection()
         Using host As New TestHost()
@@ -12,12 +22,12 @@ Public Class ApplyTests
             Assert.Equal(12, host.Added(lines, "Shape").Count(Function(l) l.Contains("level=MOD_TempComp-") And Not l.Contains("filled")))
             Assert.Contains("added Shape level=MOD_TempComp-Pavement - Asphalt gg=1 (100, 50) (122, 49.12) (122, 48.87) (100, 49.75) (100, 50)", lines)
             Assert.Equal({"1.50 Inches Top Lift", "1.50 Inches Lift 3", "1.50 Inches Lift 2", "1.50 Inches Bottom Lift", "12.00 Inches ABC", "12.00 Inches Subbase"},
-                host.Added(lines, "Text").Where(Function(l) l.Contains("Inches")).Select(Function(l) l.Split(""""c)(1)))
-            Assert.Equal({"12", "10", "12", "12", "10", "12"}, host.Added(lines, "Dimension").Select(Function(l) l.Split(""""c)(1)))
+                Callouts(host, lines))
+            Assert.Equal({"12", "10", "12", "12", "10", "12"}, Texts(host, lines, "Dimension"))
             Assert.Equal(2, host.Added(lines, "Cell").Length)
             Assert.Contains("added Line level=ALG_Primary-Horiz Alignment gg=1 (100, 40) (100, 65) style=3", lines)
             Assert.Contains("added Text level=ALG_Primary-Horiz Alignment gg=1 (100, 65) ""PGL"" angle=0 height=0.7 CenterBottom", lines)
-            Assert.Equal({"2.00%", "6:1", "2.00%", "6:1"}, host.Added(lines, "Text").Select(Function(l) l.Split(""""c)(1)).Where(Function(t) t.EndsWith("%") Or t.EndsWith(":1")))
+            Assert.Equal({"2.00%", "6:1", "2.00%", "6:1"}, Texts(host, lines, "Text").Where(Function(t) t.EndsWith("%") Or t.EndsWith(":1")))
         End Using
     End Sub
 
@@ -74,7 +84,7 @@ Public Class ApplyTests
             Assert.Contains("added Shape level=MOD_TempComp-Pavement - Concrete gg=1 (100, 50) (122, 49.12) (123.1547, 47.7867) (100, 48.6667) (100, 50)", lines)
             Assert.Contains("added Shape level=MOD_TempComp-Base - Aggregate gg=1 (100, 48.6667) (122, 47.7867) (122, 45.7867) (100, 46.6667) (100, 48.6667)", lines)
             Assert.Equal({"8.00 Inches Concrete", "12.00 Inches ABC", "12.00 Inches Subbase"},
-                host.Added(lines, "Text").Where(Function(l) l.Contains("Inches")).Select(Function(l) l.Split(""""c)(1)))
+                Callouts(host, lines))
         End Using
     End Sub
 
@@ -90,7 +100,7 @@ Public Class ApplyTests
             Assert.Contains("added Shape level=MOD_TempComp-Pavement - Asphalt gg=1 (82, 49.28) (78, 49.12) (78, 48.87) (82, 49.03) (82, 49.28)", lines)
             Assert.Equal(5, lines.Count(Function(l) l.StartsWith("added Shape level=MOD_TempComp-")))
             Assert.Equal({"1.50 Inches Widen Top Lift", "1.50 Inches Widen Middle Lift", "1.50 Inches Widen Bottom Lift", "12.00 Inches ABC", "12.00 Inches Subbase"},
-                host.Added(lines, "Text").Where(Function(l) l.Contains("Inches")).Select(Function(l) l.Split(""""c)(1)))
+                Callouts(host, lines))
         End Using
     End Sub
 
@@ -103,7 +113,7 @@ Public Class ApplyTests
             Assert.Contains("added Line level=TOPO_TERRAIN-Element gg=1 (100, 49.25) (78, 48.37) style=3", lines)
             Assert.Contains("added Line level=TOPO_TERRAIN-Element gg=1 (100, 49.25) (122, 48.37) style=3", lines)
             Assert.Equal({"1.50 Inches Top Lift", "1.50 Inches Middle Lift", "1.50 Inches Bottom Lift"},
-                host.Added(lines, "Text").Where(Function(l) l.Contains("Inches")).Select(Function(l) l.Split(""""c)(1)))
+                Callouts(host, lines))
         End Using
     End Sub
 
