@@ -112,7 +112,7 @@ Module CreateSection
         ' The median.
         If medType = "Barrier" Or medType = "Mountable" Then
             sd.P0 = sd.M
-            outline = curbOutline(sd.M, -1, wcm, medType)
+            outline = curbOutline(sd.M, -1, wcm, medCurbType)
             addVertex(sd, 0, outline(3)(1))
             For i = 3 To 0 Step -1
                 addVertex(sd, outline(i)(0), outline(i)(1))
@@ -257,9 +257,9 @@ Module CreateSection
                 ' The existing surface under the overlay.
                 createLine(pt(sd.sign * sd.P0, crown(sd.P0) - totalDepth), pt(sd.sign * sd.E, crown(sd.E) - totalDepth), True, gConfig.DES_EXISTING_GROUND)
             ElseIf pvmt = "Widening" Then
-                dIn = (t4 + t3 + t2) / 12.0
+                ' The existing pavement, as deep as the three lifts.
                 CreateLevel(gConfig.DES_EXISTING_GROUND, "g")
-                createShape(shapePoints(sd, sd.P0, sd.W, 0, dIn, False), 5, "CrossHatch", 45)
+                createShape(shapePoints(sd, sd.P0, sd.W, 0, (t4 + t3 + t2) / 12.0, False), 5, "CrossHatch", 45)
             End If
         Next
     End Sub
@@ -320,7 +320,7 @@ Module CreateSection
         Dim slope As Double
 
         If medType = "Barrier" Or medType = "Mountable" Then
-            drawCurb(sd, curbOutline(sd.M, -1, wcm, medType))
+            drawCurb(sd, curbOutline(sd.M, -1, wcm, medCurbType))
         End If
         If sd.curbType = "None" Then Exit Sub
         drawCurb(sd, curbOutline(sd.E, 1, sd.wc, sd.curbType))
