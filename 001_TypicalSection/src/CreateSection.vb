@@ -48,13 +48,8 @@ Module CreateSection
             pts = pt(sides(1).grade(i)(0), sides(1).grade(i)(1))
             If pts(0) <> grade(grade.Count - 1)(0) Or pts(1) <> grade(grade.Count - 1)(1) Then grade.Add(pts)
         Next i
-        ReDim pts(2 * grade.Count - 1)
-        For i = 0 To grade.Count - 1
-            pts(2 * i) = grade(i)(0)
-            pts(2 * i + 1) = grade(i)(1)
-        Next i
         CreateLevel(gConfig.LN_FINISHED_GRADE, "g")
-        lnStrID = createLineString(pts, grade.Count)
+        lnStrID = createLineString(flatten(grade), grade.Count)
 
         drawLayers(sides)
         For Each sd As Side In sides
