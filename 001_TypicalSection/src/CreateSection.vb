@@ -16,6 +16,9 @@ Module CreateSection
         Public opp As Boolean
         ' Pavement runs from P0 to E; a widened strip from W to E.
         Public P0, E, W As Double
+        ' The median and outside curb outlines, the sidewalk's slope, and the layers' depth so far.
+        Public medianCurb, curb As List(Of Double())
+        Public slope, depth As Double
         ' The finished grade as (offset, elevation) pairs, outward from the PGP.
         Public grade As New List(Of Double())
     End Class
@@ -89,9 +92,7 @@ Module CreateSection
         Dim d As Double
         Dim e As Double
         Dim z As Double
-        Dim outline As List(Of Double())
         Dim i As Integer
-        Dim slope As Double
 
         sd.sign = sign
         If sign < 0 Then
@@ -107,10 +108,10 @@ Module CreateSection
         ' The median.
         If medType = "Barrier" Or medType = "Mountable" Then
             sd.P0 = sd.M
-            outline = curbOutline(sd.M, -1, wcm, medCurbType)
-            addVertex(sd, 0, outline(3)(1))
+            sd.medianCurb = curbOutline(sd.M, -1, wcm, medCurbType)
+            addVertex(sd, 0, sd.medianCurb(3)(1))
             For i = 3 To 0 Step -1
-                addVertex(sd, outline(i)(0), outline(i)(1))
+                addVertex(sd, sd.medianCurb(i)(0), sd.medianCurb(i)(1))
             Next i
         ElseIf medType = "Depressed" Then
             sd.P0 = sd.M
@@ -137,16 +138,16 @@ Module CreateSection
 
         ' Curb and gutter, then the sidewalk and the bench.
         If sd.curbType <> "None" Then
-            outline = curbOutline(sd.E, 1, sd.wc, sd.curbType)
+            sd.curb = curbOutline(sd.E, 1, sd.wc, sd.curbType)
             For i = 0 To 3
-                addVertex(sd, outline(i)(0), outline(i)(1))
+                addVertex(sd, sd.curb(i)(0), sd.curb(i)(1))
             Next i
-            slope = swslope
-            If Not sd.opp Then slope = -swslope
+            sd.slope = swslope
+            If Not sd.opp Then sd.slope = -swslope
             d = sd.E + sd.wc + sd.wsw
-            addVertex(sd, d, outline(3)(1) + slope * sd.wsw)
+            addVertex(sd, d, sd.curb(3)(1) + sd.slope * sd.wsw)
             d += sd.bench
-            addVertex(sd, d, outline(3)(1) + slope * (sd.wsw + sd.bench))
+            addVertex(sd, d, sd.curb(3)(1) + sd.slope * (sd.wsw + sd.bench))
         End If
 
         ' The z-slope.
@@ -196,7 +197,6 @@ Module CreateSection
         Dim thick As Double()
         Dim names As String()
         Dim levels As String()
-        Dim depth(1) As Double
         Dim totalDepth As Double
         Dim k As Integer
         Dim n As Integer = 0
@@ -236,11 +236,11 @@ Module CreateSection
         For k = 0 To thick.Length - 1
             If thick(k) <= 0 Then Continue For
             For Each sd As Side In sides
-                depth((sd.sign + 1) \ 2) = drawLayer(sd, depth((sd.sign + 1) \ 2), thick(k), levels(k), levels(k) = pvmtLevel)
+                sd.depth = drawLayer(sd, sd.depth, thick(k), levels(k), levels(k) = pvmtLevel)
             Next
             dIn = layerStart(callout)
             dTip = dIn + (callout.E - dIn) / 2
-            pTip = pt(callout.sign * dTip, crown(dTip) - depth((callout.sign + 1) \ 2) + thick(k) / 24.0)
+            pTip = pt(callout.sign * dTip, crown(dTip) - callout.depth + thick(k) / 24.0)
             n += 1
             pTxt(0) = x0 + callout.sign * (dTip + l_dist)
             pTxt(1) = y0 + vertFactor * (crown(callout.E) - totalDepth) - n * l_vert
@@ -312,18 +312,13 @@ Module CreateSection
     Private Sub drawCurbs(ByVal sd As Side)
         Dim a As Double()
         Dim b As Double()
-        Dim slope As Double
 
-        If medType = "Barrier" Or medType = "Mountable" Then
-            drawCurb(sd, curbOutline(sd.M, -1, wcm, medCurbType))
-        End If
-        If sd.curbType = "None" Then Exit Sub
-        drawCurb(sd, curbOutline(sd.E, 1, sd.wc, sd.curbType))
+        If sd.medianCurb IsNot Nothing Then drawCurb(sd, sd.medianCurb)
+        If sd.curb Is Nothing Then Exit Sub
+        drawCurb(sd, sd.curb)
         If sd.wsw <= 0 Then Exit Sub
-        slope = swslope
-        If Not sd.opp Then slope = -swslope
-        a = curbOutline(sd.E, 1, sd.wc, sd.curbType)(3)
-        b = New Double() {a(0) + sd.wsw, a(1) + slope * sd.wsw}
+        a = sd.curb(3)
+        b = New Double() {a(0) + sd.wsw, a(1) + sd.slope * sd.wsw}
         CreateLevel(gConfig.LEVEL_CONCRETE, "g")
         createShape(flatten(New List(Of Double()) From {
             pt(sd.sign * a(0), a(1)), pt(sd.sign * b(0), b(1)),
