@@ -9,7 +9,6 @@ Imports System.IO
 Namespace Bentley.Interop.MicroStationDGN
 
     Public Enum MsdCadInputType
-        msdCadInputTypeAny = 0
         msdCadInputTypeDataPoint = 1
         msdCadInputTypeReset = 2
         msdCadInputTypeUnassignedCB = 7
@@ -452,12 +451,7 @@ Namespace Bentley.Interop.MicroStationDGN
             Vertices = points.ToArray()
         End Sub
 
-        Public Property PrimaryText(ByVal segment As Integer, ByVal field As MsdDimTextField) As String
-            Get
-                Dim text As String = Nothing
-                texts.TryGetValue(segment & "/" & field, text)
-                Return text
-            End Get
+        Public WriteOnly Property PrimaryText(ByVal segment As Integer, ByVal field As MsdDimTextField) As String
             Set(ByVal value As String)
                 texts(segment & "/" & field) = value
             End Set
