@@ -27,8 +27,8 @@ Module DrawSection
     End Property
 
     ''' <summary>
-    ''' Repeats until the input queue returns an event. Errors from GetInput are swallowed and
-    ''' the request is made again. A reset returns False with x and y set to 0.
+    ''' Repeats until the input queue returns an event. An error from GetInput ends the wait as a
+    ''' reset does: False with x and y set to 0.
     ''' </summary>
     Function GetLocation(ByRef x As Double, ByRef y As Double) As Boolean
         uStnApp.ShowCommand("Typical Section")
@@ -41,10 +41,11 @@ Module DrawSection
             Try
                 evt = uStnApp.CadInputQueue.GetInput(MsdCadInputType.msdCadInputTypeDataPoint, MsdCadInputType.msdCadInputTypeReset)
             Catch
+                Exit While
             End Try
         End While
 
-        If evt.InputType = MsdCadInputType.msdCadInputTypeDataPoint Then
+        If evt IsNot Nothing AndAlso evt.InputType = MsdCadInputType.msdCadInputTypeDataPoint Then
             x = evt.Point.X
             y = evt.Point.Y
             Return True
@@ -468,17 +469,17 @@ Module DrawSection
             dimObjEle.GraphicGroup = gGraphicGroup
             dimObjEle.Rewrite()
         Else
-            dimObjEle = uStnApp.ActiveModelReference.GraphicalElementCache.GetLastValidElement
+            dimObjEle = dimElement
         End If
         dimElement = dimObjEle
-        ' The element is moved by 0.01 in x and y, rewritten, then moved back by the same
-        ' amount, so the net displacement is zero and the final position stays on the two
-        ' reference points.
+        ' The element is moved by 0.01 in x and y, rewritten when written, then moved back by
+        ' the same amount, so the net displacement is zero and the final position stays on the
+        ' two reference points.
         p1.x = 0.01
         p1.y = 0.01
         p1.z = 0
         dimElement.Move(p1)
-        dimObjEle.Rewrite()
+        If writeOn Then dimObjEle.Rewrite()
         p1.x = -0.01
         p1.y = -0.01
         p1.z = 0
@@ -488,7 +489,7 @@ Module DrawSection
             ' An empty dimStr leaves the computed value.
             dimElement.PrimaryText(1, MsdDimTextField.msdDimTextFieldFirstAlt) = "* " & dimStr
         End If
-        dimObjEle.Rewrite()
+        If writeOn Then dimObjEle.Rewrite() Else dimObjEle.Redraw(MsdDrawingMode.msdDrawingModeNormal)
     End Sub
 
     Sub PlaceVerticalDimension(ByVal dimtop As Double(), ByVal dimbot As Double(), ByVal dimTxt As Double(), ByVal dimstr As String, Optional ByVal level As String = "")

@@ -200,8 +200,8 @@ exitFunc:
         Dim inpMessage As Bentley.Interop.MicroStationDGN.CadInputMessage
 
 
-        ' Returns 0 if MicroStation is gone and 1 for a data point with X and Y set. Returns 2 for
-        ' a reset or other input, leaving X and Y unchanged.
+        ' Returns 0 if MicroStation is gone or GetInput fails and 1 for a data point with X and Y
+        ' set. Returns 2 for a reset or other input, leaving X and Y unchanged.
         If Not isCADStillRunning() Then Exit Function
 
         ' Messages are silenced and the graphic group lock is forced on before the prompt is
@@ -215,7 +215,7 @@ exitFunc:
 
         inpMessage = Nothing
 
-        ' Errors from GetInput are swallowed and retried, so this blocks until a message arrives.
+        ' This blocks until a message arrives. An error from GetInput ends the wait.
         While inpMessage Is Nothing
             Try
                 inpMessage = uStnApp.CadInputQueue.GetInput(Bentley.Interop.MicroStationDGN.MsdCadInputType.msdCadInputTypeDataPoint,
@@ -224,11 +224,13 @@ exitFunc:
                                                             0)
 
             Catch
-                'do nothing
+                Exit While
             End Try
         End While
 
-        If inpMessage.InputType = Bentley.Interop.MicroStationDGN.MsdCadInputType.msdCadInputTypeDataPoint Then
+        If inpMessage Is Nothing Then
+            LocatePoint = 0
+        ElseIf inpMessage.InputType = Bentley.Interop.MicroStationDGN.MsdCadInputType.msdCadInputTypeDataPoint Then
             X = inpMessage.Point.X
             Y = inpMessage.Point.Y
             LocatePoint = 1

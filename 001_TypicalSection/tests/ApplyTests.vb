@@ -131,24 +131,54 @@ Public Class ApplyTests
         End Using
     End Sub
 
+    ''' <summary>The CAD program's input that fails once, as a lost link does, then gives a data point.</summary>
+    Private Class InputFailingOnce
+        Inherits IO.StringReader
+
+        Private failed As Boolean
+
+        Public Sub New()
+            MyBase.New("100,50")
+        End Sub
+
+        Public Overrides Function ReadLine() As String
+            If failed Then Return MyBase.ReadLine()
+            failed = True
+            Throw New IO.IOException("link lost")
+        End Function
+    End Class
+
     <Fact>
-    Public Sub Apply_Reset_DrawsNothing()
+    Public Sub Apply_ResetOrFailedInput_DrawsNothing()
         Using host As New TestHost()
             host.TakeOutput()
             host.Form.btnApply.PerformClick()
             Dim lines As String() = host.TakeOutput()
             Assert.Contains("command: Typical Section", lines)
             Assert.DoesNotContain(lines, Function(l) l.StartsWith("added ") Or l.StartsWith("displayed "))
+
+            Console.SetIn(New InputFailingOnce())
+            host.Form.btnApply.PerformClick()
+            Assert.DoesNotContain(host.TakeOutput(), Function(l) l.StartsWith("added "))
+            Console.SetIn(New InputFailingOnce())
+            Assert.Equal(0, ustnInterface.LocatePoint("Pick", 0, 0))
         End Using
     End Sub
 
     <Fact>
     Public Sub Apply_WritelockOff_OnlyDisplays()
         Using host As New TestHost()
+            host.Apply()
             host.Form.mnuOptionsWritelock.PerformClick()
             Dim lines As String() = host.Apply()
             Assert.DoesNotContain(lines, Function(l) l.StartsWith("added "))
             Assert.Contains("displayed LineString level=DES_Mesh-Top gg=0 (66, 45.12) (78, 49.12) (88, 49.52) (100, 50) (112, 49.52) (122, 49.12) (134, 45.12)", lines)
+
+            ' A width dimension on the finished grade written before is only displayed.
+            DrawSection.PlaceDimensionObject(0, 1, 3, "", 1)
+            lines = host.TakeOutput()
+            Assert.Contains(lines, Function(l) l.StartsWith("displayed Dimension ") And l.Contains(" (66, 45.12) (78, 49.12) "))
+            Assert.DoesNotContain(lines, Function(l) l.StartsWith("rewritten "))
         End Using
     End Sub
 
