@@ -408,11 +408,11 @@ Public Class frmMain
             EnableFields("LE", "")
             EnableFields("RE", "")
             lblT2.ForeColor = System.Drawing.Color.Red
-            ' Widening allows only none, paved, depressed or ramp medians. Any other checked
-            ' median is switched to none, which fires the median handler.
+            ' Widening allows only none, paved, depressed or ramp medians. A checked barrier or
+            ' mountable median is switched to none, which fires the median handler.
             rbnMedBarrier.Enabled = False
             rbnMedMountable.Enabled = False
-            If rbnMedNone.Checked = False And rbnMedRamp.Checked = False Then
+            If rbnMedBarrier.Checked Or rbnMedMountable.Checked Then
                 rbnMedNone.Checked = True
             End If
             chkSafetyEdge.Enabled = True

@@ -36,6 +36,21 @@ Public Class FormTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub Widening_SwitchesOnlyBarrierAndMountableMediansToNone()
+        Using host As New TestHost()
+            With host.Form
+                .rbnMedDepressed.Checked = True
+                .rbnWidening.Checked = True
+                Assert.True(.rbnMedDepressed.Checked)
+                .rbnAsphalt.Checked = True
+                .rbnMedBarrier.Checked = True
+                .rbnWidening.Checked = True
+                Assert.True(.rbnMedNone.Checked)
+            End With
+        End Using
+    End Sub
+
     Private Shared Sub CallFile(ByVal form As frmMain, ByVal method As String, ByVal fileName As String)
         GetType(frmMain).GetMethod(method, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(form, {fileName})
     End Sub
