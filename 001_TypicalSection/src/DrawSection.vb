@@ -583,12 +583,6 @@ Module DrawSection
                 ljust = -1
             End If
         End If
-        dimln = uStnApp.CreateLineElement2(Nothing, pp1, pp2)
-        If writeOn Then
-            dimln.GraphicGroup = gGraphicGroup
-            uStnApp.ActiveModelReference.AddElement(dimln)
-        End If
-        dimln.Redraw(MsdDrawingMode.msdDrawingModeNormal)
         angle1 = Math.Atan2(p2(1) - p1(1), p2(0) - p1(0))
         ' With a 6:1 slope and side 0.811, the far corner sits about 0.80 along the leader and
         ' 0.1333 to one side (0.811 × sin 9.46° ≈ 0.133). The next point steps 0.2666 across,
@@ -606,7 +600,7 @@ Module DrawSection
         p(3).y = p(0).y
         ' The circle is drawn at the arrow tip with radius 0.3.
         If bPlaceCircle Then
-            createCircle(p1, 0.3)
+            createCircle(p1, 0.3, level)
         End If
         arr = uStnApp.CreateShapeElement1(Nothing, p, MsdFillMode.msdFillModeFilled)
         If writeOn Then

@@ -679,8 +679,9 @@ Public Class frmMain
         Dim version As Double = 1.0
         If Len(fileName) = 0 Then Exit Sub
 
+        Dim strm As IO.StreamReader = Nothing
         Try
-            Dim strm As IO.StreamReader = IO.File.OpenText(fileName)
+            strm = IO.File.OpenText(fileName)
             Dim aStr As String = Trim(strm.ReadLine())
 
             ' The header is optional. Files without it are read as version 1, which has no median
@@ -753,6 +754,8 @@ Public Class frmMain
             ' Any failure, including a short file or a non-numeric line, ends here. Boxes filled
             ' before the failing line keep their new values.
             MsgBoxOnTop("Error reading file", MessageBoxButtons.OK, Nothing, MessageBoxIcon.Information, Nothing)
+        Finally
+            If strm IsNot Nothing Then strm.Close()
         End Try
     End Sub
 
