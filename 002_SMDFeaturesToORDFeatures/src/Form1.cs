@@ -106,6 +106,7 @@ namespace SMDFeatures_To_ORDFeatures
                         {
                             MessageBox.Show("Unknown error reading the MDB File", this.Text, MessageBoxButtons.OK, MessageBoxIcon.Information);
                             txtStatus.Clear();
+                            _ActiveORContent.Clear();
                             return;
                         }
                     }

@@ -267,7 +267,7 @@ namespace SMDFeatures_To_ORDFeatures
                                 {
                                     LinearFeatureSymbology lfSymbEL = new LinearFeatureSymbology();
                                     List<FeatureRef> lstLinearETRef = new List<FeatureRef>();
-                                    lstLinearETRef.Add(Helper.CreateElementTemplateRef(sLinearTemplateName, FeatureType.PointFeature, GeometryAspectType.InjectedGeometry, ETType.PointET));
+                                    lstLinearETRef.Add(Helper.CreateElementTemplateRef(sLinearTemplateName, FeatureType.LinearFeature, GeometryAspectType.InjectedGeometry, ETType.LinearET));
                                     lfSymbEL.ElementTemplateRef = lstLinearETRef.ToArray();
                                     FeatureSymbology fsEL = new FeatureSymbology();
                                     fsEL.name = sMyName;

@@ -34,7 +34,10 @@ public class MDBDataTests
         Assert.Equal(new[] { "EP", "MH", "TREE", "FENCE", "FENCE", "CL" }, symbologies.Select(s => s.name));
         Assert.IsType<PointFeatureSymbology>(symbologies[3].Item);
         Assert.IsType<LinearFeatureSymbology>(symbologies[4].Item);
-        Assert.Equal(@"Survey\Roads\LINEAR_ELEMENT", ((LinearFeatureSymbology)symbologies[0].Item).ElementTemplateRef[0].featurePath);
+        FeatureRef linearTemplate = ((LinearFeatureSymbology)symbologies[0].Item).ElementTemplateRef[0];
+        Assert.Equal(@"Survey\Roads\LINEAR_ELEMENT", linearTemplate.featurePath);
+        Assert.Equal(FeatureType.LinearFeature, linearTemplate.featureType);
+        Assert.Equal(ETType.LinearET, linearTemplate.elementTemplateType);
         var fence = (SurveyFeatureDefinition)definitions[3].ApplicationFeatureDefinitions.Item;
         Assert.Equal(new[] { TagType.PointFeatureSymbology, TagType.LinearFeatureSymbology }, fence.TaggedFeatureSymbologyRef.Select(r => r.tag).ToArray());
         Assert.Equal("\r\nNOSYM has no symbology defined and has been loaded without a default element template name" +

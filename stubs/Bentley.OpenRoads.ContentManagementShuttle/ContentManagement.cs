@@ -8,11 +8,11 @@ namespace Bentley.OpenRoads.ContentManagementShuttle
 {
     public enum TagType { PointFeatureSymbology, LinearFeatureSymbology }
 
-    public enum FeatureType { PointFeature }
+    public enum FeatureType { PointFeature, LinearFeature }
 
     public enum GeometryAspectType { InjectedGeometry }
 
-    public enum ETType { PointET }
+    public enum ETType { PointET, LinearET }
 
     public class ContentManagement
     {
