@@ -195,9 +195,9 @@ Module DrawSection
             ' The pattern is applied after AddElement, so a written shape must be rewritten to
             ' keep it. An unwritten shape is only redrawn.
             If writeOn Then
-                DirectCast(closedEl, Element).Rewrite()
+                shape.Rewrite()
             End If
-            DirectCast(closedEl, Element).Redraw(MsdDrawingMode.msdDrawingModeNormal)
+            shape.Redraw(MsdDrawingMode.msdDrawingModeNormal)
         Else
             shape.Redraw(MsdDrawingMode.msdDrawingModeNormal)
         End If
@@ -428,7 +428,6 @@ Module DrawSection
         CreateLevel(gConfig.DRAFT_TEXT_3, "r")
         Dim dimElement As DimensionElement
         Dim dimObjEle As Element
-        Dim dimObjStr As String = elemID1.ToString() & "," & elemID2.ToString & "," & vert1.ToString & "," & vert2.ToString & "," & showVerts.ToString & ",* " & dimStr & "," & height.ToString
         SetActiveDimension(gConfig.DIMENSION_STYLE)
         Dim dimObj As Element = uStnApp.ActiveModelReference.GetElementByID(elemID1)
         Dim p1 As Point3d
