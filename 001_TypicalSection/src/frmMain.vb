@@ -921,10 +921,10 @@ Public Class frmMain
     End Sub
 
     Private Sub pbxHelp_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles pbxHelp.Click
-        Dim userSettingspath As String
-        userSettingspath = System.AppDomain.CurrentDomain.BaseDirectory & "TypicalSections_Help\BRINODEX Typical Section Program Help.pdf"
+        Dim helpFilePath As String
+        helpFilePath = System.AppDomain.CurrentDomain.BaseDirectory & "TypicalSections_Help\BRINODEX Typical Section Program Help.pdf"
 
-        Shell("explorer.exe " & """" & userSettingspath & """")
+        Shell("explorer.exe " & """" & helpFilePath & """")
 
     End Sub
 
