@@ -37,7 +37,6 @@ namespace SMDFeatures_To_ORDFeatures
 
             //declare a dictionary to build the hierarchy of the folders for each item
             Dictionary<int, string> dicGroupHierarchy = new Dictionary<int, string>();
-            int iFeatureCount = 0;
             //open a connection to the MDB to read the ID, NAME, PARENT_ID, IS_CATEGORY fields
             try
             {
@@ -275,7 +274,6 @@ namespace SMDFeatures_To_ORDFeatures
                                     fsEL.Item = lfSymbEL;
                                     lstORFeatSymb.Add(fsEL);
                                 }
-                                iFeatureCount++;
                             }
                             else //item defined that's not "None" has no symbology
                             {
